@@ -116,7 +116,7 @@ Public Class frmMain
                 If InStr(strShellCommand, """%1""") > 0 Then
                     strShellCommand = strShellCommand.Replace("""%1""", """" & strReadMePath & """")
                 Else
-                    strShellCommand &= """" & strReadMePath & """"
+                    strShellCommand &= " """ & strReadMePath & """"
                 End If
 
                 Shell(strShellCommand, AppWinStyle.MaximizedFocus, True, 3000)
