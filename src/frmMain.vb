@@ -14,9 +14,7 @@ Public Class frmMain
         With FolderBrowserDialog1
             .ShowNewFolderButton = True
             .SelectedPath = "c:\"
-            .ShowDialog()
-
-            If Not (.SelectedPath = "") Then
+            If .ShowDialog() = DialogResult.OK AndAlso Not (.SelectedPath = "") Then
                 SetSpreadsheetLoc(.SelectedPath)
             End If
 
@@ -32,6 +30,7 @@ Public Class frmMain
         Dim regKey As Object
 
         regKey = My.Computer.Registry.CurrentUser.CreateSubKey(MY_KEY)
+        regKey.Close()
 
         Dim profileDir As String
         ' An empty path, the default, reloads the stored folder; a Nothing path passes through and

@@ -82,7 +82,7 @@ Public Class frmMainTests
     End Sub
 
     <Fact>
-    Public Sub ChooseFolder_StoresAndShowsTheChosenFolder_ForTheNextLoadToo()
+    Public Sub ChooseFolder_StoresAndShowsTheChosenFolder_ForTheNextLoadToo_AndCancelKeepsIt()
         Dim form As frmMain = LoadForm()
         Press(form.btrnDirectory, Sub(dialog)
                                       form.FolderBrowserDialog1.SelectedPath = tempDir
@@ -90,6 +90,11 @@ Public Class frmMainTests
                                   End Sub)
         Assert.Equal(tempDir, form.tbSpreadsheet.Text)
         Assert.Equal(tempDir, LoadForm().tbSpreadsheet.Text)
+
+        ' Cancel keeps the stored folder
+        Press(form.btrnDirectory, Sub(dialog) dialog.CancelButton.PerformClick())
+        Assert.Equal(tempDir, form.tbSpreadsheet.Text)
+        Assert.Equal(tempDir, Registry.CurrentUser.GetValue(FOLDER_VALUE))
     End Sub
 
     <Fact>
