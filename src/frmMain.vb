@@ -102,10 +102,10 @@ Public Class frmMain
         Dim strReadMePath As String = mySpreadsheetPath & "\Readme.rtf"
 
         'find WordPad
-        Const FIND_CAL_KEY = "HKEY_CLASSES_ROOT\Applications\wordpad.exe\shell\open\command"
+        Const FIND_WORDPAD_KEY = "HKEY_CLASSES_ROOT\Applications\wordpad.exe\shell\open\command"
         Dim ret As String
         Dim strShellCommand As String
-        ret = CStr(My.Computer.Registry.GetValue(FIND_CAL_KEY, "", ""))
+        ret = CStr(My.Computer.Registry.GetValue(FIND_WORDPAD_KEY, "", ""))
         strShellCommand = ret
 
         If My.Computer.FileSystem.FileExists(strReadMePath) Then
