@@ -103,10 +103,8 @@ Public Class frmMain
 
         'find WordPad
         Const FIND_WORDPAD_KEY = "HKEY_CLASSES_ROOT\Applications\wordpad.exe\shell\open\command"
-        Dim ret As String
         Dim strShellCommand As String
-        ret = CStr(My.Computer.Registry.GetValue(FIND_WORDPAD_KEY, "", ""))
-        strShellCommand = ret
+        strShellCommand = CStr(My.Computer.Registry.GetValue(FIND_WORDPAD_KEY, "", ""))
 
         If My.Computer.FileSystem.FileExists(strReadMePath) Then
             If Not strShellCommand = "" Then
