@@ -27,7 +27,7 @@ Public Class frmMain
     ''' <param name="strPath">Spreadsheet Location</param>
     Private Sub SetSpreadsheetLoc(Optional ByVal strPath As String = "")
         Const MY_KEY As String = "SOFTWARE\Garreza\DiabetesCharting"
-        Dim regKey As Object
+        Dim regKey As RegistryKey
 
         regKey = My.Computer.Registry.CurrentUser.CreateSubKey(MY_KEY)
         regKey.Close()
