@@ -14,7 +14,7 @@ Public Class frmMain
         With FolderBrowserDialog1
             .ShowNewFolderButton = True
             .SelectedPath = "c:\"
-            If .ShowDialog() = DialogResult.OK AndAlso Not (.SelectedPath = "") Then
+            If .ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Not (.SelectedPath = "") Then
                 SetSpreadsheetLoc(.SelectedPath)
             End If
 
